@@ -1,0 +1,56 @@
+Imports System.IO
+Public Class Form1
+
+    Private CommandLineArgs As ObjectModel.ReadOnlyCollection(Of String) = My.Application.CommandLineArgs
+    Private inisettings As New ini(Application.StartupPath + "\settings\config.ini")
+    Private cFIles As New List(Of String)
+    Sub wait(ByVal interval As Integer)
+        Dim sw As New Stopwatch
+        sw.Start()
+        Do While sw.ElapsedMilliseconds < interval
+            Application.DoEvents()
+        Loop
+        sw.Stop()
+    End Sub
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The decrypted version must parse as a whole number from 0 to 255. This runs outside the
+        ' Try, so a bad value fails the load.
+        Dim currver As Byte = CByte(TripleDES_Decrypt(inisettings.GetString("clientVer", "ver", ""), inisettings.GetString("donotmodify", "val", "")))
+
+        For i = 0 To CommandLineArgs.Count - 1 Step 1
+            cFIles.Add(Replace(CommandLineArgs(i), "_", " "))
+        Next
+        If cFIles.Count > 0 Then
+            Me.Show()
+            Label1.Text = ""
+            Me.Refresh()
+            ' Only the first argument is used. The text after its first "|" names the launcher
+            ' file, relative to the startup folder.
+            Dim updString As [String]() = cFIles(0).Split("|"c)
+
+            Try
+                Label1.Text = "Updating Client..."
+                File.Delete(Application.StartupPath + "\" + updString(1).ToString())
+                CircularProgress1.IsRunning = True
+                wait(2000)
+                File.Copy(Application.StartupPath + "\ClientLauncherNew.exe", Application.StartupPath + "\" + updString(1).ToString(), True)
+                File.Delete(Application.StartupPath + "\ClientLauncherNew.exe")
+                ' Example: a stored version of 7 is written back as "8", encrypted with the same
+                ' key.
+                inisettings.WriteString("clientver", "ver", TripleDES_Encrypt(CStr(currver + 1), inisettings.GetString("donotmodify", "val", "")))
+                wait(2000)
+
+                Process.Start(Application.StartupPath + "\" + updString(1).ToString())
+                wait(500)
+                Me.Close()
+                End
+            Catch ex As Exception
+                End
+            End Try
+        Else
+            End
+        End If
+    End Sub
+
+End Class
