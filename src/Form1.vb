@@ -22,6 +22,8 @@ Public Class Form1
             cFIles.Add(Replace(CommandLineArgs(i), "_", " "))
         Next
         If cFIles.Count > 0 Then
+            ' Mono maps the window only once Load returns, unless Visible changes within it.
+            Me.Visible = False
             Me.Show()
             Label1.Text = ""
             Me.Refresh()
