@@ -48,6 +48,7 @@ Public Class Form1
                 Me.Close()
                 End
             Catch ex As Exception
+                MsgBox(ex.Message)
                 End
             End Try
         Else

@@ -1,4 +1,4 @@
-' An INI file. Section and key names match whatever their case, as in Windows' INI files.
+' An INI file; section and key names match whatever their case.
 Public Class ini
     Private ReadOnly fileName As String
 

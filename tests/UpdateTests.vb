@@ -12,11 +12,13 @@ Public Class UpdateTests
         settings.WriteString("clientVer", "ver", Updater.TripleDES_Encrypt("7", "secret"))
     End Sub
 
-    Private Function Run(ByVal arguments As String) As String
+    Private Function Run(ByVal arguments As String, Optional ByVal ends As Boolean = True) As String
         Dim start As New ProcessStartInfo("mono", "Updater.exe " + arguments) With {.UseShellExecute = False, .WorkingDirectory = dir}
         start.EnvironmentVariables("MONO_IOMAP") = "all"
         start.EnvironmentVariables("MONO_PATH") = bin
-        Assert.True(Process.Start(start).WaitForExit(60000))
+        Dim started As Process = Process.Start(start)
+        Assert.Equal(ends, started.WaitForExit(If(ends, 60000, 10000)))
+        If Not ends Then started.Kill()
         Return Updater.TripleDES_Decrypt(settings.GetString("clientVer", "ver", ""), "secret")
     End Function
 
@@ -42,8 +44,8 @@ Public Class UpdateTests
     End Sub
 
     <Fact>
-    Public Sub KeepsTheVersionWhenTheUpdateFails()
-        Assert.Equal("7", Run("x|Client_Launcher.exe"))
+    Public Sub KeepsTheVersionAndShowsTheErrorWhenTheUpdateFails()
+        Assert.Equal("7", Run("x|Client_Launcher.exe", False))
         Assert.False(File.Exists(Path.Combine(dir, "launcher.log")))
     End Sub
 End Class

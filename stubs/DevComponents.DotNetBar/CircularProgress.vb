@@ -1,5 +1,5 @@
 ' Stand-in for the vendor's DotNetBar control library, which no registry serves: only what Form1
-' uses. While IsRunning is True a timer turns the arc that the control paints.
+' uses. While IsRunning a timer turns the painted arc.
 Public Enum eCornerType
     Square
 End Enum
