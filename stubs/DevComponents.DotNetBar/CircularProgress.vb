@@ -36,8 +36,8 @@ Namespace Controls
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            Dim side As Integer = Math.Min(Width, Height) - 10
             If Not IsRunning Then Return
+            Dim side As Integer = Math.Min(Width, Height) - 10
             Using pen As New Pen(Color.SteelBlue, 5)
                 e.Graphics.DrawArc(pen, (Width - side) \ 2, (Height - side) \ 2, side, side, angle, 270)
             End Using
