@@ -3,7 +3,7 @@ Public Class Form1
 
     Private CommandLineArgs As ObjectModel.ReadOnlyCollection(Of String) = My.Application.CommandLineArgs
     Private inisettings As New ini(Application.StartupPath + "\settings\config.ini")
-    Private cFIles As New List(Of String)
+    Private cFiles As New List(Of String)
     Sub wait(ByVal interval As Integer)
         Dim sw As New Stopwatch
         sw.Start()
@@ -18,10 +18,10 @@ Public Class Form1
         ' Try, so a bad value fails the load.
         Dim currver As Byte = CByte(TripleDES_Decrypt(inisettings.GetString("clientVer", "ver", ""), inisettings.GetString("donotmodify", "val", "")))
 
-        For i = 0 To CommandLineArgs.Count - 1 Step 1
-            cFIles.Add(Replace(CommandLineArgs(i), "_", " "))
+        For i = 0 To CommandLineArgs.Count - 1
+            cFiles.Add(Replace(CommandLineArgs(i), "_", " "))
         Next
-        If cFIles.Count > 0 Then
+        If cFiles.Count > 0 Then
             ' Mono maps the window only once Load returns, unless Visible changes within it.
             Me.Visible = False
             Me.Show()
@@ -29,21 +29,21 @@ Public Class Form1
             Me.Refresh()
             ' Only the first argument is used. The text after its first "|" names the launcher
             ' file, relative to the startup folder.
-            Dim updString As [String]() = cFIles(0).Split("|"c)
+            Dim updString As String() = cFiles(0).Split("|"c)
 
             Try
                 Label1.Text = "Updating Client..."
-                File.Delete(Application.StartupPath + "\" + updString(1).ToString())
+                File.Delete(Application.StartupPath + "\" + updString(1))
                 CircularProgress1.IsRunning = True
                 wait(2000)
-                File.Copy(Application.StartupPath + "\ClientLauncherNew.exe", Application.StartupPath + "\" + updString(1).ToString(), True)
+                File.Copy(Application.StartupPath + "\ClientLauncherNew.exe", Application.StartupPath + "\" + updString(1), True)
                 File.Delete(Application.StartupPath + "\ClientLauncherNew.exe")
                 ' Example: a stored version of 7 is written back as "8", encrypted with the same
                 ' key.
                 inisettings.WriteString("clientver", "ver", TripleDES_Encrypt(CStr(currver + 1), inisettings.GetString("donotmodify", "val", "")))
                 wait(2000)
 
-                Process.Start(Application.StartupPath + "\" + updString(1).ToString())
+                Process.Start(Application.StartupPath + "\" + updString(1))
                 wait(500)
                 Me.Close()
                 End
